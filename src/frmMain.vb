@@ -313,7 +313,7 @@ Friend Class frmMain
 		Select Case eventArgs.Button
 			Case System.Windows.Forms.MouseButtons.Left
 				If ht.Type = DataGridViewHitTestType.ColumnHeader Then
-					Dim maxXpos As Integer = ht.ColumnX + dgv.Columns(ht.ColumnIndex).Width
+					Dim maxXpos As Integer = dgv.GetColumnDisplayRectangle(ht.ColumnIndex, False).Right
 					' The 20-pixel close zone must match the one in dgv_MouseMove and the "X"
 					' drawn at the right edge in dgv_CellPainting.
 					If eventArgs.X > maxXpos - 20 AndAlso eventArgs.X < maxXpos Then
@@ -339,7 +339,7 @@ Friend Class frmMain
 		Dim ht As DataGridView.HitTestInfo = dgv.HitTest(eventArgs.X, eventArgs.Y)
 
 		If ht.Type = DataGridViewHitTestType.ColumnHeader Then
-			Dim maxXpos As Integer = ht.ColumnX + dgv.Columns(ht.ColumnIndex).Width
+			Dim maxXpos As Integer = dgv.GetColumnDisplayRectangle(ht.ColumnIndex, False).Right
 			If eventArgs.X > maxXpos - 20 AndAlso eventArgs.X < maxXpos Then
 				ToolTip1.SetToolTip(dgv, "Diese Spalte schliessen")
 			End If
