@@ -36,13 +36,5 @@ Namespace AccVbLib
 		Private Sub frmPopupMenu_Deactivate(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Deactivate
 			Hide()
 		End Sub
-		'############################################################################
-		' The caller keeps one menu for the program's life, so closing only hides it.
-		Private Sub frmPopupMenu_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
-			If e.CloseReason = CloseReason.UserClosing Then
-				e.Cancel = True
-				Hide()
-			End If
-		End Sub
 	End Class
 End Namespace
