@@ -34,12 +34,39 @@ Module MainWindow
 		Return CType(GetMember(frm, "m_oFileSelector"), frmFileSelector)
 	End Function
 
+	' Opens a file of the folder the way the user does, by clicking its name in the file selector.
+	Sub OpenNeighbour(ByVal frm As frmMain, ByVal sName As String)
+		Selector(frm).lb.SelectedIndex = Selector(frm).lb.Items.IndexOf(sName)
+	End Sub
+
+	' Clicks a mouse button over the grid at (x, y).
+	Sub ClickGrid(ByVal frm As frmMain, ByVal oButton As MouseButtons, ByVal x As Integer, ByVal y As Integer)
+		CallMember(frm, "dgv_MouseUp", frm.dgv, New MouseEventArgs(oButton, 1, x, y, 0))
+	End Sub
+
+	' Right-clicks the first cell of a column and clicks an item of the popup menu.
+	Sub ChooseFromMenu(ByVal frm As frmMain, ByVal lCol As Integer, ByVal lItemNr As Integer)
+		Dim rCell As Rectangle = frm.dgv.GetCellDisplayRectangle(lCol, 0, False)
+		ClickGrid(frm, MouseButtons.Right, rCell.X + 5, rCell.Y + 5)
+		CType(CType(GetMember(frm, "m_oPopupMenu"), Form).Controls(lItemNr), Button).PerformClick()
+	End Sub
+
+	' Presses a key in the grid and lets the grid's deferred handling run.
+	Sub PressKey(ByVal frm As frmMain, ByVal eKey As Keys)
+		CallMember(frm, "dgv_KeyDown", frm.dgv, New KeyEventArgs(eKey))
+		Application.DoEvents()
+	End Sub
+
 	Function GetMember(ByVal o As Object, ByVal sName As String) As Object
 		Const flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
 		Dim oProperty As PropertyInfo = o.GetType().GetProperty(sName, flags)
 		If oProperty IsNot Nothing Then Return oProperty.GetValue(o)
 		Return o.GetType().GetField(sName, flags).GetValue(o)
 	End Function
+
+	Sub SetMember(ByVal o As Object, ByVal sName As String, ByVal oValue As Object)
+		o.GetType().GetField(sName, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(o, oValue)
+	End Sub
 
 	Function CallMember(ByVal o As Object, ByVal sName As String, ParamArray aArgs() As Object) As Object
 		Return o.GetType().GetMethod(sName, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(o, aArgs)
