@@ -31,8 +31,9 @@ Namespace AccVbLib
 		End Function
 		'############################################################################
 		' A byte-order mark picks the encoding; without one the bytes are read as UTF-8 when they are
-		' valid UTF-8, else as Windows-1252. Both map every byte they are given, so nothing is left
-		' unconvertible for bBreakOnFirstError and bIgnoreUnconvertible to act on.
+		' valid UTF-8, else as Windows-1252, which maps every byte. Bytes that do not fit the encoding
+		' of a byte-order mark become U+FFFD and the conversion counts as failed, but the text is
+		' given back whole, whatever bBreakOnFirstError and bIgnoreUnconvertible ask.
 		Public Function AccVb_LoadStringFromFile(ByVal sFile As String, ByVal bBreakOnFirstError As Boolean, ByVal bIgnoreUnconvertible As Boolean, ByRef bConversionSuccessful As Boolean, ByVal oEncoding As Encoding, ByRef sMessage As String) As String
 			Dim aBytes() As Byte
 			bConversionSuccessful = False
@@ -50,7 +51,7 @@ Namespace AccVbLib
 			Catch ex As DecoderFallbackException
 				sText = Encoding.GetEncoding(1252).GetString(aBytes)
 			End Try
-			bConversionSuccessful = True
+			bConversionSuccessful = Not sText.Contains(ChrW(&HFFFD))
 			Return sText
 		End Function
 		'############################################################################
