@@ -21,7 +21,9 @@ Public Class StartTests
 					Threading.Thread.Sleep(100)
 				End While
 				Using oSecond As Process = Process.Start("mono", sArguments)
-					Assert.True(oSecond.WaitForExit(30000))
+					Dim bEnded As Boolean = oSecond.WaitForExit(30000)
+					If Not bEnded Then oSecond.Kill()
+					Assert.True(bEnded)
 				End Using
 				Assert.False(oFirst.HasExited)
 			Finally
