@@ -124,6 +124,8 @@ Namespace AccVbLib
 		' what falls outside the grid is dropped.
 		Public Sub AccVb_PasteClipboard(ByVal dgv As DataGridView, ByVal bSelectPasted As Boolean)
 			If dgv.CurrentCell Is Nothing OrElse Not Clipboard.ContainsText() Then Exit Sub
+			' An edit in progress is ended first, so that it is not committed over the pasted text.
+			dgv.EndEdit()
 			Dim sText As String = Clipboard.GetText().Replace(vbCrLf, vbLf)
 			' A line end after the last line closes it and starts no new one.
 			If sText.EndsWith(vbLf) Then sText = sText.Substring(0, sText.Length - 1)

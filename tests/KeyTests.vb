@@ -30,6 +30,9 @@ Public Class KeyTests
 
 		PressKey(frm, Keys.C Or Keys.Control)
 		frm.dgv.CurrentCell = frm.dgv(0, 2)
+		' Mono's grid opens the cell on Ctrl+V and its editor pastes the whole clipboard itself.
+		frm.dgv.BeginEdit(False)
+		frm.dgv.EditingControl.Text = Clipboard.GetText()
 		PressKey(frm, Keys.V Or Keys.Control)
 
 		Assert.Equal({"Hallo", "Welt", "Hallo", "Welt"}, Column(frm, 0))
