@@ -172,6 +172,8 @@ Friend Class frmMain
 				End If
 			Next lRow
 		Next i32Col
+		' A cell whose style alone changed is not always redrawn by itself.
+		dgv.Refresh()
 	End Sub
 	'############################################################################
 	Private Sub dgv_CurrentCellChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles dgv.CurrentCellChanged
@@ -327,6 +329,9 @@ Friend Class frmMain
 				' ColumnIndex is -1 outside a column. MarkDublets and AnalyseProject check the
 				' range before using it.
 				m_lContextColumn = ht.ColumnIndex
+				' A right click may have opened the current cell for editing; ending that edit
+				' keeps it from undoing the menu's changes and from showing the editor's own menu.
+				dgv.EndEdit()
 				AccVbLib.AccVbLib.AccVb_Display(m_oPopupMenu, True, -20, -26, False)
 		End Select
 	End Sub

@@ -23,8 +23,11 @@ Public Class MenuTests
 		OpenNeighbour(frm, "en")
 		frm.dgv.CurrentCell = frm.dgv(1, 1)
 		frm.dgv(1, 2).Selected = True
+		' Mono's grid opens the current cell for editing on a right click.
+		frm.dgv.BeginEdit(False)
 
 		ChooseFromMenu(frm, 1, 1)
+		frm.dgv.CurrentCell = frm.dgv(0, 0)
 
 		Assert.Equal({"a", "#0002#", "#0003#"}, Column(frm, 1))
 		Assert.True(frm.cbStoreCfg.Enabled)
