@@ -145,16 +145,16 @@ Class frmAnalyse
                 End If
             Next
             If sl2.Length > 0 Then
-                sl2 = vbCr & "(" & sl2 & ")"
+                sl2 = vbCrLf & "(" & sl2 & ")"
             End If
 
-            rtbStatus.Text = i32NumRowsLanguageOnly & " Texte in Sprachdatei aber nicht im Projekt" & vbCr
-            rtbStatus.Text &= i32NumRowsProjectOnly & " Texte im Projekt aber nur Indizes in Sprachdatei" & vbCr
+            rtbStatus.Text = i32NumRowsLanguageOnly & " Texte in Sprachdatei aber nicht im Projekt" & vbCrLf
+            rtbStatus.Text &= i32NumRowsProjectOnly & " Texte im Projekt aber nur Indizes in Sprachdatei" & vbCrLf
             rtbStatus.Text &= i32NumRowsProjectMissing & " Texte im Projekt aber nicht in Sprachdatei (Sprachdatei zu kurz?)" & sl2
 
             cbStart.BackColor = Color.Lime
         Else
-            ' Each warning begins with vbCr, so each one appears on its own line after this text.
+            ' Each warning begins with vbCrLf, so each one appears on its own line after this text.
             rtbStatus.Text = "Es traten Fehler beim Analysieren der Projektdateien auf. Bitte beheben sie zunächst diese Fehler und starten sie dann die Analyse erneut."
             rtbStatus.Text &= sErrors
             cbStart.BackColor = Color.Red
@@ -345,7 +345,7 @@ Class frmAnalyse
 
             ' A returned warning makes cbStart_Click skip the comparison.
             If gmc.Count = 0 Then
-                Return vbCr & "Warnung: In Datei '" & sFilename & "': Für Variable '" & sId & "' wurde keine Range gefunden."
+                Return vbCrLf & "Warnung: In Datei '" & sFilename & "': Für Variable '" & sId & "' wurde keine Range gefunden."
             End If
 
             ' Exactly one range is accepted: "'#RANGE i 100-102#" adds 100, 101 and 102. If lo is
@@ -362,10 +362,10 @@ Class frmAnalyse
             End If
 
             ' Two or more matching comments are rejected, even when they state the same range.
-            Return vbCr & "Warnung: In Datei '" & sFilename & "': Für Variable '" & sId & "' wurden mehrere Ranges gefunden."
+            Return vbCrLf & "Warnung: In Datei '" & sFilename & "': Für Variable '" & sId & "' wurden mehrere Ranges gefunden."
 
         Catch ex As Exception
-            Return vbCr & "Warnung: Exception bei Analyse der Datei '" & sFilename & _
+            Return vbCrLf & "Warnung: Exception bei Analyse der Datei '" & sFilename & _
                 "' bezüglich Variable '" & sId & "': " & ex.ToString
         End Try
 

@@ -538,7 +538,7 @@ Friend Class frmMain
 		Dim work1 As String = "" 'Statusreport'
 		m_losDubletten.Clear()
 
-		work1 = "Dublettensuche in Datei " & CStr(dgv.Columns(m_lContextColumn).HeaderCell.Tag) & Chr(13)
+		work1 = "Dublettensuche in Datei " & CStr(dgv.Columns(m_lContextColumn).HeaderCell.Tag) & vbCrLf
 		For y As Integer = 0 To dgv.RowCount - 1
 			If CStr(dgv(m_lContextColumn, y).Value) = "" Then
 				Continue For
@@ -560,7 +560,7 @@ Friend Class frmMain
 			' duplets counts the copies of the current value only and is reset before the next
 			' value.
 			If duplets > 0 Then
-				work1 &= "Es wurde" & If(duplets > 1, "n ", " ") & duplets & " Dublette" & If(duplets > 1, "n ", " ") & "von '" & work0 & "' gefunden" & Chr(13)
+				work1 &= "Es wurde" & If(duplets > 1, "n ", " ") & duplets & " Dublette" & If(duplets > 1, "n ", " ") & "von '" & work0 & "' gefunden" & vbCrLf
 				m_losDubletten.Add(work0)
 				duplets = 0
 			End If

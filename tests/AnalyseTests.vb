@@ -37,9 +37,9 @@ Public Class AnalyseTests
 
 		frmAnalysis.cbStart.PerformClick()
 
-		Assert.Equal("1 Texte in Sprachdatei aber nicht im Projekt" & vbCr &
-			"2 Texte im Projekt aber nur Indizes in Sprachdatei" & vbCr &
-			"1 Texte im Projekt aber nicht in Sprachdatei (Sprachdatei zu kurz?)" & vbCr & "(12,)", frmAnalysis.rtbStatus.Text)
+		Assert.Equal("1 Texte in Sprachdatei aber nicht im Projekt" & vbCrLf &
+			"2 Texte im Projekt aber nur Indizes in Sprachdatei" & vbCrLf &
+			"1 Texte im Projekt aber nicht in Sprachdatei (Sprachdatei zu kurz?)" & vbCrLf & "(12,)", frmAnalysis.rtbStatus.Text)
 		Assert.Equal(Color.Lime, frmAnalysis.cbStart.BackColor)
 		Dim w As Color = Color.White
 		Assert.Equal({w, w, Color.Red, w, Color.Red, w, Color.BlueViolet}, Colors(frm))
@@ -68,8 +68,8 @@ Public Class AnalyseTests
 
 		Dim sFile As String = Path.Combine(frmAnalysis.tbProjectdir.Text, "Main.vb")
 		Assert.Equal("Es traten Fehler beim Analysieren der Projektdateien auf. Bitte beheben sie zunächst diese Fehler und starten sie dann die Analyse erneut." &
-			vbCr & "Warnung: In Datei '" & sFile & "': Für Variable 'j' wurden mehrere Ranges gefunden." &
-			vbCr & "Warnung: In Datei '" & sFile & "': Für Variable 'k' wurde keine Range gefunden.", frmAnalysis.rtbStatus.Text)
+			vbCrLf & "Warnung: In Datei '" & sFile & "': Für Variable 'j' wurden mehrere Ranges gefunden." &
+			vbCrLf & "Warnung: In Datei '" & sFile & "': Für Variable 'k' wurde keine Range gefunden.", frmAnalysis.rtbStatus.Text)
 		Assert.Equal(Color.Red, frmAnalysis.cbStart.BackColor)
 		Assert.Equal("Text7", frm.dgv(0, 6).Value)
 	End Sub

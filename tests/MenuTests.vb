@@ -6,9 +6,9 @@ Public Class MenuTests
 
 		ChooseFromMenu(frm, 0, 2)
 
-		Assert.Equal("Dublettensuche in Datei " & CStr(frm.dgv.Columns(0).HeaderCell.Tag) & vbCr &
-			"Es wurden 2 Dubletten von 'a' gefunden" & vbCr &
-			"Es wurde 1 Dublette von 'b' gefunden" & vbCr &
+		Assert.Equal("Dublettensuche in Datei " & CStr(frm.dgv.Columns(0).HeaderCell.Tag) & vbCrLf &
+			"Es wurden 2 Dubletten von 'a' gefunden" & vbCrLf &
+			"Es wurde 1 Dublette von 'b' gefunden" & vbCrLf &
 			"Insgesamt 2 Einträge mit Dubletten gefunden", frm.rtbStatus.Text)
 		Assert.Equal({False, False, True, True, True, False}, Enumerable.Range(0, 6).Select(Function(lRow) frm.dgv(0, lRow).Style.BackColor = Color.Red))
 
