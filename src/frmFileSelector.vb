@@ -70,7 +70,7 @@ Const sFilter As String = "*.lang"
 		' Ignores changes raised while InitializeComponent runs.
 		If Not m_bFormInitialized Then Return
         If lb.SelectedIndex = -1 Then Exit Sub
-        RaiseEvent FileSelected(m_sWorkingDir & "\" & CStr(lb.Items.Item( lb.SelectedIndex )))
+        RaiseEvent FileSelected(m_sWorkingDir & Path.DirectorySeparatorChar & CStr(lb.Items.Item( lb.SelectedIndex )))
 		lb.Items.RemoveAt( lb.SelectedIndex )
         If lb.Items.Count = 0 Then
             me.Hide

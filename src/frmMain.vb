@@ -80,7 +80,7 @@ Friend Class frmMain
 					Dim sAbsoluteFile As String
 					' The path is passed to AddFile without ".lang" because AddFile appends the
 					' extension.
-					sAbsoluteFile = m_sWorkingDir + "\" + IO.Path.GetFileNameWithoutExtension(sFileName)
+					sAbsoluteFile = m_sWorkingDir + IO.Path.DirectorySeparatorChar + IO.Path.GetFileNameWithoutExtension(sFileName)
 					AddFile(sAbsoluteFile)
 
 					m_oFileSelector = New frmFileSelector(m_sWorkingDir)
@@ -435,7 +435,7 @@ Friend Class frmMain
 		If Not bFound Then
 			' The Tag holds the full path with ".lang", while AddFile expects the path without
 			' extension and appends it itself.
-			AddFile(System.IO.Directory.GetParent(sFileName).ToString & "\" & IO.Path.GetFileNameWithoutExtension(sFileName))
+			AddFile(System.IO.Directory.GetParent(sFileName).ToString & IO.Path.DirectorySeparatorChar & IO.Path.GetFileNameWithoutExtension(sFileName))
 		End If
 	End Sub
 	'############################################################################

@@ -13,7 +13,7 @@ Public Class AnalyseTests
 		frm = OpenMain(LanguageFile)
 		ChooseFromMenu(frm, 0, 3)
 		Dim frmAnalysis As frmAnalyse = CType(GetMember(frm, "m_frmAnalyse"), frmAnalyse)
-		Assert.Equal(frm.dgv.Columns(0).HeaderCell.Tag, frmAnalysis.tbLanguagefile.Text)
+		Assert.Equal(StartFile, frmAnalysis.tbLanguagefile.Text)
 		Assert.Equal(Path.GetDirectoryName(Folder), frmAnalysis.tbProjectdir.Text)
 		frmAnalysis.tbProjectdir.Text = sProject
 		Return frmAnalysis

@@ -6,6 +6,7 @@ Public Class ColumnTests
 		OpenNeighbour(frm, "en")
 
 		Assert.Equal({"Hello", "Welt"}, Column(frm, 1))
+		Assert.Equal(LangFile("en"), frm.dgv.Columns(1).HeaderCell.Tag)
 		Assert.Equal(Color.Yellow, frm.dgv(1, 0).Style.BackColor)
 		Assert.NotEqual(Color.Yellow, frm.dgv(1, 1).Style.BackColor)
 		Assert.Equal({"fr"}, Selector(frm).lb.Items.Cast(Of String)())
