@@ -37,7 +37,8 @@ Class frmAnalyse
     Private Sub cbChooseLanguagefile_Click(sender As Object, e As EventArgs) Handles cbChooseLanguagefile.Click
         OpenFileDialog1.Filter = "Sprachdateien (*.lang)|*.lang|Alle Dateien (*.*)|*.*"
         OpenFileDialog1.FilterIndex = 1
-        OpenFileDialog1.InitialDirectory = Path.GetFullPath(tbLanguagefile.Text)
+        ' The dialog starts in the folder of the named file; with no name it keeps its own start.
+        If Trim(tbLanguagefile.Text) <> "" Then OpenFileDialog1.InitialDirectory = Path.GetDirectoryName(Path.GetFullPath(tbLanguagefile.Text))
 
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             tbLanguagefile.Text = OpenFileDialog1.FileName
@@ -333,15 +334,15 @@ Class frmAnalyse
 
     ''' <summary>
     ''' Searches the whole file for a comment "'#RANGE &lt;sId&gt; &lt;lo&gt;-&lt;hi&gt;#" and
-    ''' records lo through hi inclusive. sId goes into the pattern as is, so regex metacharacters in
-    ''' it take effect, and a pattern that does not parse ends in the Catch.
+    ''' records lo through hi inclusive. sId is matched as plain text, so an id such as "a(i)" or
+    ''' "o.Count" needs the same text in the comment.
     ''' </summary>
     Private Function InsertRangeOfIndizes(sSuchtext As String, sId As String, sFilename As String) As String
         Try
             ' prüfe ob Kommentare mit gewünschtem IdString vorhanden sind und füge ggf. Indexe hinzu.
             ' Wird kein Kommentar gefunden: Fehlermeldung als Returnwert
             Dim gmc As MatchCollection = _
-                Regex.Matches(sSuchtext, "'#RANGE " & sId & " (\d+)\-(\d+)#")
+                Regex.Matches(sSuchtext, "'#RANGE " & Regex.Escape(sId) & " (\d+)\-(\d+)#")
 
             ' A returned warning makes cbStart_Click skip the comparison.
             If gmc.Count = 0 Then

@@ -28,7 +28,7 @@ Public Class AnalyseTests
 		Dim frm As frmMain = Nothing
 		Dim frmAnalysis As frmAnalyse = OpenAnalysis(frm,
 			"Main.vb", "Label1.Text = MultiLang_Text(4, ""Text4"")" & vbCrLf &
-				"Label2.Text = GetRow(100 + i, 1)" & vbCrLf & "'#RANGE i 5-6#" & vbCrLf & "' #0003#" & vbCrLf &
+				"Label2.Text = GetRow(100 + aIdx(i), 1)" & vbCrLf & "'#RANGE aIdx(i) 5-6#" & vbCrLf & "' #0003#" & vbCrLf &
 				"Private Sub AppSpecificOptionsHandler(ByRef los As List(Of String))" & vbCrLf & "los.Add(MultiLang_Text(7, ""Text7""))" & vbCrLf & "End Sub",
 			"sub/Other.vb", "Label3.Text = MultiLang_Row(12, 1)",
 			"notes.txt", "#0007#")
@@ -72,6 +72,29 @@ Public Class AnalyseTests
 			vbCrLf & "Warnung: In Datei '" & sFile & "': Für Variable 'k' wurde keine Range gefunden.", frmAnalysis.rtbStatus.Text)
 		Assert.Equal(Color.Red, frmAnalysis.cbStart.BackColor)
 		Assert.Equal("Text7", frm.dgv(0, 6).Value)
+	End Sub
+
+	<Fact>
+	Public Sub LanguageFileDialogStartsInTheFolderOfTheNamedFile()
+		Dim frm As frmMain = Nothing
+		Dim frmAnalysis As frmAnalyse = OpenAnalysis(frm)
+		' Cancels each file dialog once it shows.
+		Using tmr As New Timer With {.Interval = 300}
+			AddHandler tmr.Tick, Sub()
+									 Dim frmDialog As Form = Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(f) f.Modal)
+									 If frmDialog IsNot Nothing Then frmDialog.Close()
+								 End Sub
+			tmr.Start()
+
+			frmAnalysis.cbChooseLanguagefile.PerformClick()
+
+			Assert.Equal(Folder, frmAnalysis.OpenFileDialog1.InitialDirectory)
+
+			frmAnalysis.tbLanguagefile.Text = ""
+			frmAnalysis.cbChooseLanguagefile.PerformClick()
+
+			Assert.Equal("", frmAnalysis.tbLanguagefile.Text)
+		End Using
 	End Sub
 
 	<Fact>
