@@ -601,8 +601,9 @@ Friend Class frmMain
 	Private Sub CutRows()
 		Dim lMaximumFileLineCount As Integer = 0
 		For lFile As Integer = 0 To dgv.ColumnCount - 1
-			' Columns whose file path contains ".indizes" are never trimmed.
-			If CStr(dgv.Columns(lFile).HeaderCell.Tag).Contains(".indizes") Then Continue For
+			' Placeholders in columns whose file path contains ".indizes" are never cleared; they
+			' count as content, so these columns keep their rows.
+			Dim bIndexFile As Boolean = CStr(dgv.Columns(lFile).HeaderCell.Tag).Contains(".indizes")
 			'------------------------------------------------------------------------------------------------------------------
 			' in a column, traverse the column from the bottom up
 			' as long as each entry is numbered correctly or empty, remove it from the display.
@@ -612,7 +613,7 @@ Friend Class frmMain
 				If CStr(dgv(lFile, lRowIdx).Value) = "" Then
 					' empty cell always can be deleted
 					Continue For
-				ElseIf CStr(dgv(lFile, lRowIdx).Value) = "#" + Format(lRowIdx + 1, "0000") + "#" Then
+				ElseIf Not bIndexFile AndAlso CStr(dgv(lFile, lRowIdx).Value) = "#" + Format(lRowIdx + 1, "0000") + "#" Then
 					' correctly numbered cell indicates cell is stored on harddrive an can be removed without data loss
 					dgv(lFile, lRowIdx).Value = ""
 					cbStoreCfg.Enabled = True

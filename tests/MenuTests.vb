@@ -41,15 +41,15 @@ Public Class MenuTests
 	Public Sub CutRowsRemovesTrailingPlaceholdersButNotFromIndexFiles()
 		Dim frm As frmMain = OpenMain("a" & vbCrLf & "#0002#" & vbCrLf & "c" & vbCrLf & "#0004#" & vbCrLf,
 			"en", "a" & vbCrLf & "b" & vbCrLf & "#0003#",
-			"de.indizes", "1" & vbCrLf & "2" & vbCrLf & "3" & vbCrLf & "4" & vbCrLf & "5" & vbCrLf & "6")
+			"de.indizes", "1" & vbCrLf & "2" & vbCrLf & "3" & vbCrLf & "4" & vbCrLf & "#0005#")
 		OpenNeighbour(frm, "en")
 		OpenNeighbour(frm, "de.indizes")
 
 		ChooseFromMenu(frm, 0, 5)
 
-		Assert.Equal({"a", "#0002#", "c"}, Column(frm, 0))
-		Assert.Equal({"a", "b", ""}, Column(frm, 1))
-		Assert.Equal({"1", "2", "3"}, Column(frm, 2))
+		Assert.Equal({"a", "#0002#", "c", "", Nothing}, Column(frm, 0))
+		Assert.Equal({"a", "b", "", Nothing, Nothing}, Column(frm, 1))
+		Assert.Equal({"1", "2", "3", "4", "#0005#"}, Column(frm, 2))
 	End Sub
 
 	<Fact>
