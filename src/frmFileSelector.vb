@@ -56,8 +56,9 @@ Const sFilter As String = "*.lang"
 	
 	Private Sub frmFileSelector_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 		Me.Hide()
-		' Cancelling keeps the window alive; it is only hidden and can be shown again.
-		e.Cancel = -1
+		' Cancelling a close by the user keeps the window alive; it is only hidden and can be shown
+		' again. A close by the application or by Windows goes ahead.
+		e.Cancel = (e.CloseReason = CloseReason.UserClosing)
 	End Sub
 	
 	Private Sub frmFileSelector_Shown( source As Object,  e As EventArgs) Handles MyBase.Shown

@@ -308,6 +308,7 @@ Friend Class frmMain
 				.Handled = True
 			End With
 		End If
+		fontToSet.Dispose()
 	End Sub
 	'############################################################################
 	Private Sub dgv_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles dgv.MouseUp
@@ -347,8 +348,11 @@ Friend Class frmMain
 			Dim maxXpos As Integer = dgv.GetColumnDisplayRectangle(ht.ColumnIndex, False).Right
 			If eventArgs.X > maxXpos - 20 AndAlso eventArgs.X < maxXpos Then
 				ToolTip1.SetToolTip(dgv, "Diese Spalte schliessen")
+				Exit Sub
 			End If
 		End If
+		' Anywhere else on the grid the hint is taken off again.
+		If ToolTip1.GetToolTip(dgv) <> "" Then ToolTip1.SetToolTip(dgv, "")
 	End Sub
 	Private Sub rtbStatus_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rtbStatus.VisibleChanged
 		' Resets the status height whenever the box is shown or hidden.
@@ -452,6 +456,7 @@ Friend Class frmMain
 		If lColIdx <> -1 Then
 			For i As Integer = 1 To dgv.RowCount
 				dgv(lColIdx, i - 1).Style.BackColor = Color.White
+				If lColIdx = m_ptOldcell.X And i - 1 = m_ptOldcell.Y Then m_aOldColors(0) = Color.White
 			Next i
 		Else
 			rtbStatus.Text = "Fehler beim Markieren von Zellen: Spalte für Datei " & sFileName & " nicht gefunden."
@@ -555,6 +560,7 @@ Friend Class frmMain
 					' The first occurrence is selected and every later copy is painted red.
 					dgv(m_lContextColumn, y).Selected = True
 					dgv(m_lContextColumn, i).Style.BackColor = Color.Red
+					If m_lContextColumn = m_ptOldcell.X And i = m_ptOldcell.Y Then m_aOldColors(0) = Color.Red
 				End If
 			Next
 			' duplets counts the copies of the current value only and is reset before the next
