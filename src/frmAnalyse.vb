@@ -28,9 +28,9 @@ Class frmAnalyse
     ''' i32Reason is 1 for a text in the language file that the project does not use. It is 2 for a
     ''' used index that has only a placeholder.
     ''' </summary>
-    Public Shadows Event evMarkCell(ByVal sFilename As String, ByVal i32RowIndex As Integer, ByVal i32Reason As Integer)
+    Public Shadows Event evMarkCell(ByVal sFilename As String, ByVal i32Line As Integer, ByVal i32Reason As Integer)
 
-    Public Shadows Event evSetCellToIndex(ByVal sFilename As String, ByVal iRowIndex As Integer)
+    Public Shadows Event evSetCellToIndex(ByVal sFilename As String, ByVal iLine As Integer)
 
     Public Shadows Event evFileSelected(ByVal sFileName As String)
 
@@ -135,23 +135,23 @@ Class frmAnalyse
                 End If
             Next
 
-            Dim sl2 As String = ""
+            Dim sMissingIndexes As String = ""
 
             For iIndex As Integer = 0 To m_lstIndexes.Count - 1
                 ' Indexes beyond the last entry of the language file are listed in the order they
                 ' were found, each followed by a comma, e.g. "(18,20,)".
                 If m_lstIndexes(iIndex) > sl.GetSeparatorCount + 1 Then
                     i32NumRowsProjectMissing += 1
-                    sl2 &= CType(m_lstIndexes(iIndex), String) & ","
+                    sMissingIndexes &= m_lstIndexes(iIndex) & ","
                 End If
             Next
-            If sl2.Length > 0 Then
-                sl2 = vbCrLf & "(" & sl2 & ")"
+            If sMissingIndexes.Length > 0 Then
+                sMissingIndexes = vbCrLf & "(" & sMissingIndexes & ")"
             End If
 
             rtbStatus.Text = i32NumRowsLanguageOnly & " Texte in Sprachdatei aber nicht im Projekt" & vbCrLf
             rtbStatus.Text &= i32NumRowsProjectOnly & " Texte im Projekt aber nur Indizes in Sprachdatei" & vbCrLf
-            rtbStatus.Text &= i32NumRowsProjectMissing & " Texte im Projekt aber nicht in Sprachdatei (Sprachdatei zu kurz?)" & sl2
+            rtbStatus.Text &= i32NumRowsProjectMissing & " Texte im Projekt aber nicht in Sprachdatei (Sprachdatei zu kurz?)" & sMissingIndexes
 
             cbStart.BackColor = Color.Lime
         Else
@@ -181,13 +181,13 @@ Class frmAnalyse
             Dim bIgnoreUnconvertible As Boolean = False
             Dim bConversionSuccessful As Boolean = False
             Dim sMessage As String = ""
-            Dim sFilehandle As String
+            Dim sFileContent As String
 
-            sFilehandle = RalvibexVbLib.RalvibexVbLib.RalvibexVb_LoadStringFromFile(sFilename, bBreakOnFirstError, bIgnoreUnconvertible, bConversionSuccessful, Nothing, sMessage)
+            sFileContent = RalvibexVbLib.RalvibexVbLib.RalvibexVb_LoadStringFromFile(sFilename, bBreakOnFirstError, bIgnoreUnconvertible, bConversionSuccessful, Nothing, sMessage)
 
             ' welche Indizes werden als Parameter übergeben?
             ' auflisten: Wenn zulässig: eintragen in lstIndexes
-            SkipRegion(sFilehandle, "Private Sub AppSpecificOptionsHandler(ByRef los As List(Of String))", "End Sub")
+            SkipRegion(sFileContent, "Private Sub AppSpecificOptionsHandler(ByRef los As List(Of String))", "End Sub")
 
             ' Group 1 is the digits right after the parenthesis, and group 3 is everything from
             ' there up to the next comma. Group 3 is empty only when the comma follows the digits
@@ -203,7 +203,7 @@ Class frmAnalyse
             ' Variablen (noch) nicht übersetzt ist. Erst wenn im Ausgabetext-Control angezeigt
             ' steht der Text in der richtigen Sprache. In internen Arbeitsvariablen steht also immer
             ' Deutsch!
-            mcInFileText = Regex.Matches(sFilehandle, "MultiLang_Text\((\d+)( \+ )?([^,]*),")
+            mcInFileText = Regex.Matches(sFileContent, "MultiLang_Text\((\d+)( \+ )?([^,]*),")
             For iTexts As Integer = 0 To mcInFileText.Count - 1
                 Dim iIndex As Integer
 
@@ -220,11 +220,11 @@ Class frmAnalyse
                 Else
                     ' Text wird konkateniert, Anzahl der Indexe weiß man aber vorher nicht
                     ' Prüfe Anzahl der Indexe
-                    sErrorMsg &= InsertRangeOfIndizes(sFilehandle, mcInFileText.Item(iTexts).Groups(3).ToString, sFilename)
+                    sErrorMsg &= InsertRangeOfIndizes(sFileContent, mcInFileText.Item(iTexts).Groups(3).ToString, sFilename)
                 End If
             Next
 
-            mcInFileText = Regex.Matches(sFilehandle, "MultiLang_Row\((\d+)( \+ )?([^,]*),")
+            mcInFileText = Regex.Matches(sFileContent, "MultiLang_Row\((\d+)( \+ )?([^,]*),")
             For iTexts As Integer = 0 To mcInFileText.Count - 1
                 Dim iIndex As Integer
 
@@ -239,12 +239,12 @@ Class frmAnalyse
                 Else
                     ' Text wird konkateniert, Anzahl der Indexe weiß man aber vorher nicht
                     ' Prüfe Anzahl der Indexe
-                    sErrorMsg &= InsertRangeOfIndizes(sFilehandle, mcInFileText.Item(iTexts).Groups(3).ToString, sFilename)
+                    sErrorMsg &= InsertRangeOfIndizes(sFileContent, mcInFileText.Item(iTexts).Groups(3).ToString, sFilename)
                 End If
             Next
 
             ' Alle Angaben von #...# auflisten: Wenn zulässig: eintragen in lstIndexes
-            mcInFileText = Regex.Matches(sFilehandle, "#(\d+)#")
+            mcInFileText = Regex.Matches(sFileContent, "#(\d+)#")
             ' Picks up "#<digits>#" anywhere in the file, in comments and string literals alike,
             ' so placeholders written there count as used.
             For iCommentedText = 0 To mcInFileText.Count - 1
@@ -263,7 +263,7 @@ Class frmAnalyse
             ' stehen, da der Text in diesen Variablen (noch) nicht übersetzt ist. Erst wenn im Ausgabe
             ' text-Control angezeigt steht der Text in der richtigen Sprache. In internen Arbeitsvariablen
             ' steht also immer Deutsch!
-            mcInFileText = Regex.Matches(sFilehandle, "GetText\((\d+)( \+ )?([^,]*),")
+            mcInFileText = Regex.Matches(sFileContent, "GetText\((\d+)( \+ )?([^,]*),")
             For iTexts As Integer = 0 To mcInFileText.Count - 1
                 Dim iIndex As Integer
 
@@ -277,7 +277,7 @@ Class frmAnalyse
                 Else
                     ' Text wird konkateniert, Anzahl der Indexe weiß man aber vorher nicht
                     ' Prüfe Anzahl der Indexe
-                    sErrorMsg &= InsertRangeOfIndizes(sFilehandle, mcInFileText.Item(iTexts).Groups(3).ToString, sFilename)
+                    sErrorMsg &= InsertRangeOfIndizes(sFileContent, mcInFileText.Item(iTexts).Groups(3).ToString, sFilename)
                 End If
             Next
 
@@ -285,7 +285,7 @@ Class frmAnalyse
             ' zugreift, die wiederum im letzten Schritt eingetragene Indizes gesetzt wurden.
             ' Daher muss hier die Existenz der Indizes bereits zum jetzigen Zeitpunkt verifiziert
             ' werden.
-            mcInFileText = Regex.Matches(sFilehandle, "GetRow\((\d+)( \+ )?([^,]*),")
+            mcInFileText = Regex.Matches(sFileContent, "GetRow\((\d+)( \+ )?([^,]*),")
             For iTexts As Integer = 0 To mcInFileText.Count - 1
                 Dim iIndex As Integer
 
@@ -299,7 +299,7 @@ Class frmAnalyse
                 Else
                     ' Text wird konkateniert, Anzahl der Indexe weiß man aber vorher nicht
                     ' Prüfe Anzahl der Indexe
-                    sErrorMsg &= InsertRangeOfIndizes(sFilehandle, mcInFileText.Item(iTexts).Groups(3).ToString, sFilename)
+                    sErrorMsg &= InsertRangeOfIndizes(sFileContent, mcInFileText.Item(iTexts).Groups(3).ToString, sFilename)
                 End If
             Next
 
@@ -317,17 +317,13 @@ Class frmAnalyse
 
         Dim iPosBegin As Integer
         Dim iPosEnd As Integer
-        Dim sData1 As String
-        Dim sData3 As String
 
         iPosBegin = sData.IndexOf(sBeginMarker)
         If iPosBegin > -1 Then
             ' Beginn des auszulassenden Bereichs wurde gefunden!
             iPosEnd = sData.IndexOf(sEndMarker, iPosBegin)
             If iPosEnd > -1 Then
-                sData1 = sData.Substring(0, iPosBegin)
-                sData3 = sData.Substring(iPosEnd + sEndMarker.Length)
-                sData = sData1 & sData3
+                sData = sData.Substring(0, iPosBegin) & sData.Substring(iPosEnd + sEndMarker.Length)
             End If
         End If
     End Sub
@@ -341,19 +337,19 @@ Class frmAnalyse
         Try
             ' prüfe ob Kommentare mit gewünschtem IdString vorhanden sind und füge ggf. Indexe hinzu.
             ' Wird kein Kommentar gefunden: Fehlermeldung als Returnwert
-            Dim gmc As MatchCollection = _
+            Dim mcRanges As MatchCollection = _
                 Regex.Matches(sSuchtext, "'#RANGE " & Regex.Escape(sId) & " (\d+)\-(\d+)#")
 
             ' A returned warning makes cbStart_Click skip the comparison.
-            If gmc.Count = 0 Then
+            If mcRanges.Count = 0 Then
                 Return vbCrLf & "Warnung: In Datei '" & sFilename & "': Für Variable '" & sId & "' wurde keine Range gefunden."
             End If
 
             ' Exactly one range is accepted: "'#RANGE i 100-102#" adds 100, 101 and 102. If lo is
             ' above hi, the loop runs zero times and nothing is added, yet "" is returned.
-            If gmc.Count = 1 Then
-                Dim iLower As Integer = Val(gmc.Item(0).Groups(1).ToString)
-                Dim iUpper As Integer = Val(gmc.Item(0).Groups(2).ToString)
+            If mcRanges.Count = 1 Then
+                Dim iLower As Integer = Val(mcRanges.Item(0).Groups(1).ToString)
+                Dim iUpper As Integer = Val(mcRanges.Item(0).Groups(2).ToString)
                 For iIndex As Integer = iLower To iUpper
                     If Not m_lstIndexes.Contains(iIndex) Then
                         m_lstIndexes.Add(iIndex)

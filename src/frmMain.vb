@@ -51,7 +51,7 @@ Friend Class frmMain
 			sFileName = Command()
 
 			If Len(sFileName) = 0 Then
-				MsgBox("Beim Start von " & Application.ProductName & " müssen Pfad/Name der zu bearbeitenden Datei als Parameter in der Kommandozeile übergeben werden!", MsgBoxStyle.Information, Application.ProductName & " Ver. " & Application.ProductVersion.ToString())
+				MsgBox("Beim Start von " & Application.ProductName & " müssen Pfad/Name der zu bearbeitenden Datei als Parameter in der Kommandozeile übergeben werden!", MsgBoxStyle.Information, Application.ProductName & " Ver. " & Application.ProductVersion)
 				' TerminateHandler ends the process with End, so the code after this call does not
 				' run.
 				TerminateHandler("Abbruch: Fehlender Kommandozeilen-Parameter.")
@@ -115,7 +115,7 @@ Friend Class frmMain
 	End Sub
 	'############################################################################
 	Private Sub frmMain_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-		Text = " Melnorel Multi Language Editor Ver. " & Application.ProductVersion.ToString() & _
+		Text = " Melnorel Multi Language Editor Ver. " & Application.ProductVersion & _
 				" x" & If(AccVbLib.AccVbLib.AccVb_GetAppBits = 64, "64", "86") & " - Synoptical View - " + m_sWorkingDir
 	End Sub
 	'############################################################################
@@ -463,7 +463,7 @@ Friend Class frmMain
 		End If
 	End Sub
 	'############################################################################
-	Private Sub frmAnalyse_MarkCell(ByVal sFileName As String, ByVal lIdx As Integer, ByVal i32Reason As Integer) Handles m_frmAnalyse.evMarkCell
+	Private Sub frmAnalyse_MarkCell(ByVal sFileName As String, ByVal lLine As Integer, ByVal i32Reason As Integer) Handles m_frmAnalyse.evMarkCell
 		Dim lColIdx As Integer = -1
 		'------------------------------------------------------------------------------
 		For lColumnIdx As Integer = 0 To dgv.ColumnCount - 1
@@ -474,25 +474,25 @@ Friend Class frmMain
 		Next lColumnIdx
 		'------------------------------------------------------------------------------
 		If lColIdx <> -1 Then
-			' lIdx is a 1-based line number. Reason 1 paints m_colLanguageFileNotProjekt and
+			' lLine is a 1-based line number. Reason 1 paints m_colLanguageFileNotProjekt and
 			' reason 2 paints m_colProjektNotLanguageFile; other values only select the cell.
-			dgv(lColIdx, lIdx - 1).Selected = True
+			dgv(lColIdx, lLine - 1).Selected = True
 			Select Case i32Reason
 				Case 1
-					dgv(lColIdx, lIdx - 1).Style.BackColor = m_colLanguageFileNotProjekt
+					dgv(lColIdx, lLine - 1).Style.BackColor = m_colLanguageFileNotProjekt
 					' Same bookkeeping as in cbRefresh_Click, so the mark survives when the
 					' current cell moves away.
-					If lColIdx = m_ptOldcell.X And lIdx - 1 = m_ptOldcell.Y Then m_aOldColors(0) = m_colLanguageFileNotProjekt
+					If lColIdx = m_ptOldcell.X And lLine - 1 = m_ptOldcell.Y Then m_aOldColors(0) = m_colLanguageFileNotProjekt
 				Case 2
-					dgv(lColIdx, lIdx - 1).Style.BackColor = m_colProjektNotLanguageFile
-					If lColIdx = m_ptOldcell.X And lIdx - 1 = m_ptOldcell.Y Then m_aOldColors(0) = m_colProjektNotLanguageFile
+					dgv(lColIdx, lLine - 1).Style.BackColor = m_colProjektNotLanguageFile
+					If lColIdx = m_ptOldcell.X And lLine - 1 = m_ptOldcell.Y Then m_aOldColors(0) = m_colProjektNotLanguageFile
 			End Select
 		Else
 			rtbStatus.Text = "Fehler beim Markieren von Zellen: Spalte für Datei " & sFileName & " nicht gefunden."
 		End If
 	End Sub
 	'############################################################################
-	Private Sub frmAnalyse_SetCellToIndex(ByVal sFileName As String, ByVal lIdx As Integer) Handles m_frmAnalyse.evSetCellToIndex
+	Private Sub frmAnalyse_SetCellToIndex(ByVal sFileName As String, ByVal lLine As Integer) Handles m_frmAnalyse.evSetCellToIndex
 		Dim lColIdx As Integer = -1
 		'------------------------------------------------------------------------------
 		For lColumnIdx As Integer = 0 To dgv.ColumnCount - 1
@@ -502,10 +502,10 @@ Friend Class frmMain
 			End If
 		Next lColumnIdx
 		'------------------------------------------------------------------------------
-		If lColIdx <> -1 AndAlso lIdx > 0 Then
-			' lIdx is a 1-based line number, so the cell is at row lIdx - 1 and gets that line's
+		If lColIdx <> -1 AndAlso lLine > 0 Then
+			' lLine is a 1-based line number, so the cell is at row lLine - 1 and gets that line's
 			' placeholder.
-			dgv(lColIdx, lIdx - 1).Value = "#" & Format(lIdx, "0000") & "#"
+			dgv(lColIdx, lLine - 1).Value = "#" & Format(lLine, "0000") & "#"
 			cbStoreCfg.Enabled = True
 		Else
 			rtbStatus.Text = "Fehler beim Setzen von Zellen auf Index: Spalte für Datei " & sFileName & " nicht gefunden."
@@ -539,11 +539,11 @@ Friend Class frmMain
 	Private Sub MarkDublets()
 		If m_lContextColumn < 0 OrElse m_lContextColumn >= dgv.ColumnCount Then Exit Sub
 		Dim duplets As Integer = 0
-		Dim work0 As String = "" 'content'
-		Dim work1 As String = "" 'Statusreport'
+		Dim sDublette As String = ""
+		Dim sReport As String = ""
 		m_losDubletten.Clear()
 
-		work1 = "Dublettensuche in Datei " & CStr(dgv.Columns(m_lContextColumn).HeaderCell.Tag) & vbCrLf
+		sReport = "Dublettensuche in Datei " & CStr(dgv.Columns(m_lContextColumn).HeaderCell.Tag) & vbCrLf
 		For y As Integer = 0 To dgv.RowCount - 1
 			If CStr(dgv(m_lContextColumn, y).Value) = "" Then
 				Continue For
@@ -555,7 +555,7 @@ Friend Class frmMain
 			End If
 			For i = y + 1 To dgv.RowCount - 1
 				If CStr(dgv(m_lContextColumn, y).Value) = CStr(dgv(m_lContextColumn, i).Value) Then
-					work0 = CStr(dgv(m_lContextColumn, i).Value)
+					sDublette = CStr(dgv(m_lContextColumn, i).Value)
 					duplets += 1
 					' The first occurrence is selected and every later copy is painted red.
 					dgv(m_lContextColumn, y).Selected = True
@@ -566,16 +566,16 @@ Friend Class frmMain
 			' duplets counts the copies of the current value only and is reset before the next
 			' value.
 			If duplets > 0 Then
-				work1 &= "Es wurde" & If(duplets > 1, "n ", " ") & duplets & " Dublette" & If(duplets > 1, "n ", " ") & "von '" & work0 & "' gefunden" & vbCrLf
-				m_losDubletten.Add(work0)
+				sReport &= "Es wurde" & If(duplets > 1, "n ", " ") & duplets & " Dublette" & If(duplets > 1, "n ", " ") & "von '" & sDublette & "' gefunden" & vbCrLf
+				m_losDubletten.Add(sDublette)
 				duplets = 0
 			End If
 		Next
 		If m_losDubletten.Count = 0 Then
 			rtbStatus.Text = "Es wurden keine Dubletten gefunden"
 		Else
-			work1 = work1 & "Insgesamt " & CStr(m_losDubletten.Count) & " Einträge mit Dubletten gefunden"
-			rtbStatus.Text = work1
+			sReport = sReport & "Insgesamt " & m_losDubletten.Count & " Einträge mit Dubletten gefunden"
+			rtbStatus.Text = sReport
 		End If
 		rtbStatus.Visible = True
 	End Sub
@@ -797,7 +797,7 @@ Friend Class frmMain
 	'############################################################################'
 	Private Sub CloseColumn(ByVal lIdx As Integer)
 		If lIdx = 0 And dgv.Columns.Count = 1 Then
-			MsgBox("Es muss mindestens eine Datei geöffnet bleiben", MsgBoxStyle.Information, Application.ProductName & " Ver. " & Application.ProductVersion.ToString())
+			MsgBox("Es muss mindestens eine Datei geöffnet bleiben", MsgBoxStyle.Information, Application.ProductName & " Ver. " & Application.ProductVersion)
 		Else
 			If lIdx < 0 Or lIdx > dgv.Columns.Count - 1 Then
 				Exit Sub
